@@ -74,6 +74,7 @@ Public Class Form1
             Validator.ValidateXDocument(OutFile, SchemaFile)
         Catch ex As Exception
             Validator.WriteLog("Error while validating file. Reason could be: Schema file not correct.")
+            Validator.WriteLog("validation_finished")
 
         End Try
 
