@@ -14,11 +14,11 @@ Public Class Form1
 
     Dim Logtext As String
 
-    Const SchemaDefault = "https://www.catalogtools.example/bmecat/bmecat_2005.xsd"
+    Dim BaseURL As String = System.Configuration.ConfigurationManager.AppSettings("BaseURL")
+    Dim SchemaDefault As String = BaseURL & SchemaDefaultFile
     Const SchemaDefaultFile = "bmecat_2005.xsd"
     Const FAQURL = "https://www.catalogtools.example/bmecatconverter-faq.html"
     Const URLCONTACT = "https://www.catalogtools.example/contact"
-    Const BaseURL = "https://www.catalogtools.example/bmecat/"
     Const TemplateFile = "BMEcatConverter-ProductData-Template.xlsx"
     ''' <summary>
     ''' Ends with a backslash, so download file names are appended directly.
