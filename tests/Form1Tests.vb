@@ -41,4 +41,21 @@ Public Class Form1Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CancelledDialogLeavesTheBoxAsItWas()
+        Using form As New Form1
+            form.Show()
+            Find(form, "TextBox2").Text = ConverterTests.NewDir()
+            Dim before = {Find(form, "TextBox2").Text, Find(form, "TextBox3").Text}
+            ' Closes the dialog, as its Cancel button does, once its modal loop runs.
+            Using timer As New Timer With {.Interval = 500}
+                AddHandler timer.Tick, Sub() Application.OpenForms.Cast(Of Form).Where(Function(f) f IsNot form).ToList().ForEach(Sub(f) f.Close())
+                timer.Start()
+                CType(Find(form, "Button3"), Button).PerformClick()
+                CType(Find(form, "Button4"), Button).PerformClick()
+            End Using
+            Assert.Equal(before, {Find(form, "TextBox2").Text, Find(form, "TextBox3").Text})
+        End Using
+    End Sub
+
 End Class

@@ -154,14 +154,12 @@ Public Class Form1
 
 
     Private Sub OpenFileDialog(FileDialog As FileDialog, Fillbox As TextBox)
-        FileDialog.ShowDialog()
-        Fillbox.Text = FileDialog.FileName
+        If FileDialog.ShowDialog() = DialogResult.OK Then Fillbox.Text = FileDialog.FileName
 
     End Sub
 
     Private Sub OpenDirectoryDialog(DirectoryDialog As FolderBrowserDialog, Fillbox As TextBox)
-        DirectoryDialog.ShowDialog()
-        Fillbox.Text = DirectoryDialog.SelectedPath
+        If DirectoryDialog.ShowDialog() = DialogResult.OK Then Fillbox.Text = DirectoryDialog.SelectedPath
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -253,12 +251,13 @@ Public Class Form1
         request.Method = "HEAD"
         Try
 
-            Dim response = request.GetResponse()
-            If CType(response, System.Net.HttpWebResponse).StatusCode.ToString = "OK" Then
-                Return True
-            Else
-                Return False
-            End If
+            Using response = request.GetResponse()
+                If CType(response, System.Net.HttpWebResponse).StatusCode.ToString = "OK" Then
+                    Return True
+                Else
+                    Return False
+                End If
+            End Using
 
         Catch
             Return False
