@@ -4,8 +4,8 @@
 set -e
 cd "$(dirname "$0")"
 PORT=${PORT:-8765}
-dotnet build 001_BMEcatConverterWinGUI/src/BMEcatConverterWinGUI.vbproj -nologo -v q
-out=001_BMEcatConverterWinGUI/src/bin/Debug/net48
+dotnet build BMEcatConverterWinGUI/BMEcatConverterWinGUI.vbproj -nologo -v q
+out=BMEcatConverterWinGUI/bin/Debug/net48
 sed -i "s|key=\"BaseURL\" value=\"[^\"]*\"|key=\"BaseURL\" value=\"http://127.0.0.1:$PORT/bmecat/\"|" $out/BMEcatConverterWinGUI.exe.config
 python3 -m http.server --bind 127.0.0.1 "$PORT" --directory stubs/www >/dev/null 2>&1 &
 trap "kill $!" EXIT
