@@ -48,7 +48,7 @@ Public Class XMLValidator
 
     ' Validates a xml file with a xsd file
     Public Sub ValidateXDocument(xmlFilePath As String, xsdFilePath As String)
-        Dim xdoc = Xml.Linq.XDocument.Load((xmlFilePath))
+        Dim xdoc = Xml.Linq.XDocument.Load(xmlFilePath)
         Dim xsd = New XmlSchemaSet()
         xsd.Add(vbNullString, xsdFilePath)
         Dim errorBuilder = New XmlValidationErrorBuilder()

@@ -216,7 +216,7 @@ Public Class Form1
         If Not File.Exists(SchemaFile) Then
             SchemaFile = SchemaDefault
 
-            If Not CType(URLExists(SchemaFile).ToString, Boolean) Then
+            If Not URLExists(SchemaFile) Then
                 ValidateFile = False
 
             End If
