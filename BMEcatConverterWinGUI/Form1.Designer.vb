@@ -43,7 +43,7 @@ Partial Class Form1
         Me.mnAbout = New System.Windows.Forms.ToolStripMenuItem()
         Me.LinkLabel1 = New System.Windows.Forms.LinkLabel()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox()
-        Me.Label1 = New System.Windows.Forms.RichTextBox()
+        Me.rtbLog = New System.Windows.Forms.RichTextBox()
         Me.LinkLabel2 = New System.Windows.Forms.LinkLabel()
         Me.lblDownloadSchema = New System.Windows.Forms.LinkLabel()
         Me.ckboxTestmode = New System.Windows.Forms.CheckBox()
@@ -195,7 +195,7 @@ Partial Class Form1
         '
         'GroupBox1
         '
-        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Controls.Add(Me.rtbLog)
         Me.GroupBox1.Controls.Add(Me.LinkLabel1)
         Me.GroupBox1.Location = New System.Drawing.Point(206, 170)
         Me.GroupBox1.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
@@ -206,17 +206,17 @@ Partial Class Form1
         Me.GroupBox1.TabStop = False
         Me.GroupBox1.Text = "Infos"
         '
-        'Label1
+        'rtbLog
         '
-        Me.Label1.BackColor = System.Drawing.SystemColors.Control
-        Me.Label1.BorderStyle = System.Windows.Forms.BorderStyle.None
-        Me.Label1.Font = New System.Drawing.Font("Segoe UI", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point)
-        Me.Label1.Location = New System.Drawing.Point(6, 37)
-        Me.Label1.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
-        Me.Label1.Name = "Label1"
-        Me.Label1.Size = New System.Drawing.Size(548, 245)
-        Me.Label1.TabIndex = 11
-        Me.Label1.Text = ""
+        Me.rtbLog.BackColor = System.Drawing.SystemColors.Control
+        Me.rtbLog.BorderStyle = System.Windows.Forms.BorderStyle.None
+        Me.rtbLog.Font = New System.Drawing.Font("Segoe UI", 8.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point)
+        Me.rtbLog.Location = New System.Drawing.Point(6, 37)
+        Me.rtbLog.Margin = New System.Windows.Forms.Padding(3, 2, 3, 2)
+        Me.rtbLog.Name = "rtbLog"
+        Me.rtbLog.Size = New System.Drawing.Size(548, 245)
+        Me.rtbLog.TabIndex = 11
+        Me.rtbLog.Text = ""
         '
         'LinkLabel2
         '
@@ -313,7 +313,7 @@ Partial Class Form1
     Friend WithEvents mnStartConversion As ToolStripMenuItem
     Friend WithEvents LinkLabel1 As LinkLabel
     Friend WithEvents GroupBox1 As GroupBox
-    Friend WithEvents Label1 As RichTextBox
+    Friend WithEvents rtbLog As RichTextBox
     Friend WithEvents LinkLabel2 As LinkLabel
     Friend WithEvents lblDownloadSchema As LinkLabel
     Friend WithEvents ckboxTestmode As CheckBox

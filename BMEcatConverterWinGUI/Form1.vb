@@ -108,7 +108,7 @@ Public Class Form1
         If Me.InvokeRequired Then
             Me.Invoke(New MethodInvoker(AddressOf HandleConverterInfoEvent))
         Else
-            Label1.AppendText(Converter.Logger.Info + vbCrLf)
+            rtbLog.AppendText(Converter.Logger.Info + vbCrLf)
             ' This exact string ends the conversion phase.
             If Converter.Logger.Info = "conversion_done" Then
 
@@ -142,7 +142,7 @@ Public Class Form1
         If Me.InvokeRequired Then
             Me.Invoke(New MethodInvoker(AddressOf HandleValidatorInfoEvent))
         Else
-            Label1.AppendText(Validator.Logger.Info + vbCrLf)
+            rtbLog.AppendText(Validator.Logger.Info + vbCrLf)
             ' This exact string ends the run and frees the start controls.
             If Validator.Logger.Info = "validation_finished" Then
                 RemoveHandler Validator.Logger.XEvent, AddressOf HandleValidatorInfoEvent
@@ -166,7 +166,7 @@ Public Class Form1
         OpenFileDialog(OpenFileDialog1, TextBox1)
     End Sub
 
-    Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button3.Click
+    Private Sub Button3_Click(sender As Object, e As EventArgs) Handles Button3.Click
         OpenDirectoryDialog(FolderBrowserDialog1, TextBox2)
     End Sub
 
@@ -185,7 +185,7 @@ Public Class Form1
         ' already reach the log box.
         AddHandler Converter.Logger.XEvent, AddressOf HandleConverterInfoEvent
 
-        Label1.Clear()
+        rtbLog.Clear()
         LinkLabel1.Text = ""
         LinkLabel1.Refresh()
 

@@ -12,11 +12,11 @@ Public Class Form1Tests
         Find(Form, "TextBox3").Text = SchemaFile
         CType(Find(Form, "btStartConversion"), Button).PerformClick()
         Dim until = DateTime.Now.AddSeconds(60)
-        While Not Find(Form, "Label1").Text.Contains("validation_finished") AndAlso DateTime.Now < until
+        While Not Find(Form, "rtbLog").Text.Contains("validation_finished") AndAlso DateTime.Now < until
             Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While
-        Return Find(Form, "Label1").Text
+        Return Find(Form, "rtbLog").Text
     End Function
 
     <Fact>
